@@ -54,17 +54,7 @@ Public Class AlarmForm
         Next
 
         ' Rebuilds the main window's list in the same order as the grid.
-        With MainForm.ListBox2
-            .Items.Clear()
-            For Each i As My_Alarm_Type In vData_Alarm
-                If DateDiff(DateInterval.Second, Now, i.End_date) < 0 Then
-                    tmp_date_str = "已过期"
-                Else
-                    tmp_date_str = CInt(Math.Ceiling(DateDiff(DateInterval.Second, Now, i.End_date) / 86400)).ToString & "天"
-                End If
-                .Items.Add(i.Name & "[" & tmp_date_str & "]")
-            Next
-        End With
+        Show_Alarm_List()
 
     End Sub
 
