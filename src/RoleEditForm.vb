@@ -66,7 +66,8 @@ Public Class RoleEditForm
                 .Rows(.Rows.Count - 1).HeaderCell.Value = My_Role.ID.ToString
             Next
             .AutoResizeColumns()
-            .AutoResizeRowHeadersWidth(DataGridViewRowHeadersWidthSizeMode.AutoSizeToDisplayedHeaders)
+            ' Under Mono this throws when there is no row, since the width comes out below the minimum.
+            If .Rows.Count > 0 Then .AutoResizeRowHeadersWidth(DataGridViewRowHeadersWidthSizeMode.AutoSizeToDisplayedHeaders)
         End With
     End Sub
 

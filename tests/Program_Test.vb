@@ -1,0 +1,101 @@
+Imports Forms = D_N_F多号管理器.My.MyProject
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Each test starts the program as its start does, on saved data that it writes itself, and
+''' answers the dialogs that the program opens the way a user would. All windows are closed after.
+''' </summary>
+Public MustInherit Class Program_Test
+    Implements IDisposable
+
+    Private ReadOnly Pending As New Queue(Of Object)
+    Private ReadOnly Answered As New HashSet(Of Form)
+    Private Unexpected As String
+    Private Unanswered_Since As Date = Date.MaxValue
+    Private WithEvents Answer_Timer As New Timer With {.Interval = 50}
+
+    Protected Sub New()
+        ' An exception in the program's handlers fails the test instead of ending the program.
+        AddHandler Application.ThreadException, AddressOf Record_Exception
+        For Each File As String In {Code.Role_File, Code.Equip_File, Code.Data_File, Code.Alarm_File, Code.Setting_File}
+            IO.File.Delete(File)
+        Next
+    End Sub
+
+    Protected Function Start_Main() As MainForm
+        Forms.Forms.MainForm.Show()
+        Application.DoEvents()
+        Return Forms.Forms.MainForm
+    End Function
+
+    Protected Function Open_Form(Of T As Form)() As T
+        Application.DoEvents()
+        Return Application.OpenForms.OfType(Of T).Single
+    End Function
+
+    ''' <summary>
+    ''' Answers the next dialogs in order: a string is typed into an InputBox and OK pressed, a
+    ''' DialogResult closes a message box with that button, and an Action runs on the dialog.
+    ''' </summary>
+    Protected Sub Answer(ParamArray Answers() As Object)
+        For Each Each_Answer As Object In Answers
+            Pending.Enqueue(Each_Answer)
+        Next
+        ' A dialog shown before the pending window messages are handled closes at once under Mono.
+        Application.DoEvents()
+        Answer_Timer.Start()
+    End Sub
+
+    Private Sub Answer_Timer_Tick(sender As Object, e As EventArgs) Handles Answer_Timer.Tick
+        Dim Dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not Answered.Contains(f))
+        If Dialog Is Nothing Then Exit Sub
+        If Pending.Count = 0 Then
+            ' A dialog that no answer was given for is cancelled after five seconds, and fails the test.
+            If Unanswered_Since = Date.MaxValue Then Unanswered_Since = Now
+            If Now > Unanswered_Since.AddSeconds(5) Then
+                Unexpected = String.Join(" ", Dialog.Controls.Cast(Of Control).Select(Function(c) c.Text))
+                Answered.Add(Dialog)
+                Dialog.DialogResult = DialogResult.Cancel
+            End If
+            Exit Sub
+        End If
+        Unanswered_Since = Date.MaxValue
+        Dim Next_Answer As Object = Pending.Dequeue()
+        If TypeOf Next_Answer Is Action(Of Form) Then
+            Dialog.BeginInvoke(Next_Answer, Dialog)
+            Exit Sub
+        End If
+        Answered.Add(Dialog)
+        If TypeOf Next_Answer Is String Then
+            Dialog.Controls.OfType(Of TextBox).Single.Text = Next_Answer
+            Dialog.DialogResult = DialogResult.OK
+        Else
+            Dialog.DialogResult = Next_Answer
+        End If
+    End Sub
+
+    ''' <summary>Lets the program run until the condition holds, at most ten seconds.</summary>
+    Protected Sub Wait_For(ByVal Condition As Func(Of Boolean))
+        Dim Deadline As Date = Now.AddSeconds(10)
+        Do Until Condition() Or Now > Deadline
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Assert.True(Condition())
+    End Sub
+
+    Private Sub Record_Exception(sender As Object, e As Threading.ThreadExceptionEventArgs)
+        Unexpected = e.Exception.ToString
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        RemoveHandler Application.ThreadException, AddressOf Record_Exception
+        Answer_Timer.Dispose()
+        For Each Open As Form In Application.OpenForms.Cast(Of Form).Reverse.ToList
+            Open.Dispose()
+        Next
+        Assert.Null(Unexpected)
+        Assert.Empty(Pending)
+    End Sub
+End Class
