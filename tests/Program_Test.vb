@@ -35,6 +35,13 @@ Public MustInherit Class Program_Test
     End Function
 
     ''' <summary>
+    ''' Xvfb has no window manager to activate a window, so the test raises Activated as one would.
+    ''' </summary>
+    Protected Sub Activate(ByVal Window As Form)
+        GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Window, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
     ''' Answers the next dialogs in order: a string is typed into an InputBox and OK pressed, a
     ''' DialogResult closes a message box with that button, and an Action runs on the dialog.
     ''' </summary>

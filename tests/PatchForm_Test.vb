@@ -1,0 +1,104 @@
+Public Class PatchForm_Test
+    Inherits Program_Test
+
+    ' The game is a host program: its stand-in is a folder named 地下城与勇士 with ImagePacks2 and SoundPacks.
+    Private ReadOnly Game As String = IO.Path.Combine(IO.Path.GetTempPath(), "dnf-game-" & Guid.NewGuid.ToString("N"), "地下城与勇士")
+    Private ReadOnly Config_File As String
+    Private Patch_Manager As PatchForm
+
+    Public Sub New()
+        IO.Directory.CreateDirectory(IO.Path.Combine(Game, "ImagePacks2"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(Game, "SoundPacks"))
+        Dim Local As String = IO.Path.Combine(IO.Path.GetTempPath(), "dnf-local-" & Guid.NewGuid.ToString("N"))
+        Environment.SetEnvironmentVariable("LOCALAPPDATA", IO.Path.Combine(Local, "Local"))
+        Config_File = IO.Path.Combine(Local, "LocalLow", "DNF", "DNF.cfg")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(Config_File))
+        IO.File.WriteAllLines(Code.Setting_File, {"[Setting]", "EDITING_YUN_USER=tester"})
+        Cloud.Start()
+        Cloud.Put("aplication-dnf-path", "reg|hklm|SOFTWARE\nowhere|path" & vbCrLf & "path|$(driver)" & Game.TrimStart("/"c).Replace("/", "\") & vbCrLf, Text.Encoding.Unicode)
+        Cloud.Put("resourcespath-list", "[info]" & vbCrLf & "count=1" & vbCrLf & "[list0]" & vbCrLf & "name=语音包" & vbCrLf & "update=2019-01-01" & vbCrLf & "count=2" & vbCrLf & "disk=1" & vbCrLf & "key=voice" & vbCrLf)
+        Cloud.Put("voice/detail", "http://oss-dnf.example|SoundPacks|voice_a.npk" & vbCrLf & "http://oss-dnf.example|ImagePacks2|voice_b.npk" & vbCrLf)
+        Cloud.Put("voice/voice_a.npk", "A")
+        Cloud.Put("voice/voice_b.npk", "B")
+        Cloud.Put("tester-patch-list", "界面补丁{PatchSplitFlag}ui.npk" & vbNewLine)
+        Cloud.Put("tester-patch-items-ui.npk", "UI")
+        Cloud.Put("tester-dnfcfg", "cloud config")
+        Cloud.Put("tester-dnfcfg-update", "2020,5,6,7,8,9")
+    End Sub
+
+    Private Sub Open_Patch_Manager()
+        Start_Main().补丁管理器ToolStripMenuItem.PerformClick()
+        Patch_Manager = Open_Form(Of PatchForm)()
+        Activate(Patch_Manager)
+        Wait_For(Function() Patch_Manager.TextBox2.Text.Contains("配置文件检测完毕"))
+    End Sub
+
+    Private Function Game_File(ByVal Folder As String, ByVal Name As String) As String
+        Dim File As String = IO.Path.Combine(Game, Folder, Name)
+        Return If(IO.File.Exists(File), IO.File.ReadAllText(File), Nothing)
+    End Function
+
+    <Fact>
+    Public Sub First_Activation_Finds_The_Game_And_Loads_The_Lists()
+        Open_Patch_Manager()
+        Assert.Equal(Game, Patch_Manager.TextBox1.Text.Replace("\", "/"))
+        Assert.Equal({"界面补丁"}, Patch_Manager.ListBox1.Items.Cast(Of String))
+        Assert.Equal({"语音包"}, Patch_Manager.ListBox2.Items.Cast(Of String))
+        Assert.Equal("2020-05-06 07:08", Patch_Manager.Label2.Text)
+        Assert.Equal("未找到本地数据", Patch_Manager.Label3.Text)
+        Assert.True(Patch_Manager.RadioButton9.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub A_Path_List_Without_The_Game_Asks_For_The_Folder()
+        Cloud.Put("aplication-dnf-path", "path|$(driver)nowhere\地下城与勇士" & vbCrLf, Text.Encoding.Unicode)
+        Open_Patch_Manager()
+        Assert.Equal("无法找到DNF安装路径，请手工指定游戏文件夹", Patch_Manager.TextBox1.Text)
+        Assert.True(Patch_Manager.RadioButton2.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub Deploy_Puts_Patches_And_Config_In_Place()
+        Open_Patch_Manager()
+        Patch_Manager.RadioButton6.Checked = True
+        Patch_Manager.Button6.PerformClick()
+        Assert.Equal("UI", Game_File("ImagePacks2", "ui.npk"))
+        Assert.Equal("cloud config", IO.File.ReadAllText(Config_File))
+        Assert.Equal(New Date(2020, 5, 6, 7, 8, 0), IO.File.GetLastWriteTime(Config_File))
+        Wait_For(Function() Patch_Manager.TextBox2.Text.Contains("下载结束"))
+        Assert.Equal("A", Game_File("SoundPacks", "voice_a.npk"))
+        Assert.Equal("B", Game_File("ImagePacks2", "voice_b.npk"))
+    End Sub
+
+    <Fact>
+    Public Sub Clear_Removes_The_Patch_Files()
+        For Each Name As String In {"ImagePacks2/ui.npk", "ImagePacks2/voice_b.npk", "SoundPacks/voice_a.npk", "ImagePacks2/other.npk"}
+            IO.File.WriteAllText(IO.Path.Combine(Game, Name), "old")
+        Next
+        Open_Patch_Manager()
+        Patch_Manager.RadioButton6.Checked = True
+        Patch_Manager.Button7.PerformClick()
+        Assert.Null(Game_File("ImagePacks2", "ui.npk"))
+        Assert.Null(Game_File("ImagePacks2", "voice_b.npk"))
+        Assert.Null(Game_File("SoundPacks", "voice_a.npk"))
+        Assert.Equal("old", Game_File("ImagePacks2", "other.npk"))
+    End Sub
+
+    <Fact>
+    Public Sub Config_Goes_Up_And_Comes_Down_With_Its_Time()
+        IO.File.WriteAllText(Config_File, "local config")
+        IO.File.SetLastWriteTime(Config_File, New Date(2021, 3, 4, 5, 6, 7))
+        Open_Patch_Manager()
+        Answer(DialogResult.Yes)
+        Patch_Manager.Button8.PerformClick()
+        Assert.Equal("local config", Cloud.Read("tester-dnfcfg"))
+        Assert.Equal("2021,3,4,5,6,7", Cloud.Read("tester-dnfcfg-update"))
+        Assert.Equal("2021-03-04 05:06", Patch_Manager.Label2.Text)
+
+        IO.File.Delete(Config_File)
+        Answer(DialogResult.Yes)
+        Patch_Manager.Button9.PerformClick()
+        Assert.Equal("local config", IO.File.ReadAllText(Config_File))
+        Assert.Equal(New Date(2021, 3, 4, 5, 6, 0), IO.File.GetLastWriteTime(Config_File))
+    End Sub
+End Class
