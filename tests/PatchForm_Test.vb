@@ -31,6 +31,7 @@ Public Class PatchForm_Test
         Patch_Manager = Open_Form(Of PatchForm)()
         Activate(Patch_Manager)
         Wait_For(Function() Patch_Manager.TextBox2.Text.Contains("配置文件检测完毕"))
+
     End Sub
 
     Private Function Game_File(ByVal Folder As String, ByVal Name As String) As String
@@ -100,5 +101,70 @@ Public Class PatchForm_Test
         Patch_Manager.Button9.PerformClick()
         Assert.Equal("local config", IO.File.ReadAllText(Config_File))
         Assert.Equal(New Date(2021, 3, 4, 5, 6, 0), IO.File.GetLastWriteTime(Config_File))
+    End Sub
+
+    <Fact>
+    Public Sub Custom_Patches_Are_Added_And_Removed_In_UserPatch()
+        Dim Patch_File As String = IO.Path.Combine(IO.Path.GetTempPath(), "skin" & Guid.NewGuid.ToString("N") & ".npk")
+        IO.File.WriteAllText(Patch_File, "SKIN")
+        Open_Patch_Manager()
+        Dim Choose_File As Action(Of Form) =
+            Sub(Dialog)
+                Dim Chooser As FileDialog = Application.OpenForms.OfType(Of UserPatch).Single.OpenFileDialog1
+                CType(GetType(FileDialog).GetField("fileNameComboBox", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Chooser), ComboBox).Text = Patch_File
+                CType(GetType(FileDialog).GetField("openSaveButton", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Chooser), Button).PerformClick()
+            End Sub
+        Answer(Sub(Dialog) CType(Dialog, UserPatch).Button1.PerformClick(), Choose_File, "皮肤补丁", Sub(Dialog) Dialog.Close())
+        Patch_Manager.Button3.PerformClick()
+        Assert.Equal({"界面补丁", "皮肤补丁"}, Patch_Manager.ListBox1.Items.Cast(Of String))
+        Assert.Equal("SKIN", Cloud.Read("tester-patch-items-" & IO.Path.GetFileName(Patch_File)))
+
+        Answer(Sub(Dialog)
+                   CType(Dialog, UserPatch).ListBox1.SelectedIndex = 0
+                   CType(Dialog, UserPatch).Button2.PerformClick()
+                   Dialog.Close()
+               End Sub)
+        Patch_Manager.Button3.PerformClick()
+        Assert.Equal({"皮肤补丁"}, Patch_Manager.ListBox1.Items.Cast(Of String))
+    End Sub
+
+    <Fact>
+    Public Sub Client_Patch_Window_Shows_The_List_And_The_Game_Folder()
+        Open_Patch_Manager()
+        Dim Shown As String = Nothing
+        Answer(Sub(Dialog)
+                   With CType(Dialog, GamePatch)
+                       Shown = String.Join("|", .TextBox1.Text.Replace("\", "/"), .ListBox1.Items(0), .TextBox2.Text, .TextBox3.Text, .TextBox4.Text, .TextBox5.Text)
+                   End With
+                   Dialog.Close()
+               End Sub)
+        Patch_Manager.Button4.PerformClick()
+        Assert.Equal(Game & "|语音包|语音包|2019-01-01|2|1mb", Shown)
+    End Sub
+
+    <Fact>
+    Public Sub Client_Patch_Is_Applied_In_The_Background()
+        Open_Patch_Manager()
+        Answer(Sub(Dialog) CType(Dialog, GamePatch).Button3.PerformClick(), DialogResult.Yes,
+               Sub(Dialog)
+                   Wait_For(Function() CType(Dialog, GamePatch).Log.Text = "下载结束")
+                   Dialog.Close()
+               End Sub)
+        Patch_Manager.Button4.PerformClick()
+        Assert.Equal("A", Game_File("SoundPacks", "voice_a.npk"))
+        Assert.Equal("B", Game_File("ImagePacks2", "voice_b.npk"))
+    End Sub
+
+    <Fact>
+    Public Sub Client_Patch_Is_Deleted()
+        For Each Name As String In {"ImagePacks2/voice_b.npk", "SoundPacks/voice_a.npk", "SoundPacks/other.npk"}
+            IO.File.WriteAllText(IO.Path.Combine(Game, Name), "old")
+        Next
+        Open_Patch_Manager()
+        Answer(Sub(Dialog) CType(Dialog, GamePatch).Button4.PerformClick(), DialogResult.Yes, Sub(Dialog) Dialog.Close())
+        Patch_Manager.Button4.PerformClick()
+        Assert.Null(Game_File("ImagePacks2", "voice_b.npk"))
+        Assert.Null(Game_File("SoundPacks", "voice_a.npk"))
+        Assert.Equal("old", Game_File("SoundPacks", "other.npk"))
     End Sub
 End Class

@@ -12,6 +12,7 @@ Public MustInherit Class Program_Test
     Private ReadOnly Pending As New Queue(Of Object)
     Private ReadOnly Answered As New HashSet(Of Form)
     Private Unexpected As String
+    Private Action_Pending As Boolean
     Private Unanswered_Since As Date = Date.MaxValue
     Private WithEvents Answer_Timer As New Timer With {.Interval = 50}
 
@@ -54,9 +55,22 @@ Public MustInherit Class Program_Test
         Answer_Timer.Start()
     End Sub
 
+    ''' <summary>
+    ''' An exception here would stop the timer for good under Mono, so it fails the test instead.
+    ''' </summary>
     Private Sub Answer_Timer_Tick(sender As Object, e As EventArgs) Handles Answer_Timer.Tick
-        Dim Dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not Answered.Contains(f))
-        If Dialog Is Nothing Then Exit Sub
+        Try
+            Answer_Dialog()
+        Catch ex As Exception
+            Unexpected = ex.ToString
+        End Try
+    End Sub
+
+    Private Sub Answer_Dialog()
+        ' Mono's own flag, set once a window has loaded and been shown: no dialog is answered while it loads.
+        Dim Shown_Raised As Reflection.FieldInfo = GetType(Form).GetField("shown_raised", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim Dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Shown_Raised.GetValue(f) AndAlso Not Answered.Contains(f))
+        If Dialog Is Nothing Or Action_Pending Then Exit Sub
         If Pending.Count = 0 Then
             ' A dialog that no answer was given for is cancelled after five seconds, and fails the test.
             If Unanswered_Since = Date.MaxValue Then Unanswered_Since = Now
@@ -69,8 +83,17 @@ Public MustInherit Class Program_Test
         End If
         Unanswered_Since = Date.MaxValue
         Dim Next_Answer As Object = Pending.Dequeue()
-        If TypeOf Next_Answer Is Action(Of Form) Then
-            Dialog.BeginInvoke(Next_Answer, Dialog)
+        If TypeOf Next_Answer Is [Delegate] Then
+            ' Runs on a timer of its own after this tick, so that the dialogs it opens are answered, and no other answer is given until it has started.
+            Action_Pending = True
+            Dim Runner As New Timer With {.Interval = 1}
+            AddHandler Runner.Tick, Sub()
+                                        Runner.Dispose()
+                                        Action_Pending = False
+                                        CType(Next_Answer, [Delegate]).DynamicInvoke(Dialog)
+                                    End Sub
+            Runner.Start()
+
             Exit Sub
         End If
         Answered.Add(Dialog)
@@ -94,13 +117,15 @@ Public MustInherit Class Program_Test
 
     Private Sub Record_Exception(sender As Object, e As Threading.ThreadExceptionEventArgs)
         Unexpected = e.Exception.ToString
+
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         RemoveHandler Application.ThreadException, AddressOf Record_Exception
         Answer_Timer.Dispose()
-        For Each Open As Form In Application.OpenForms.Cast(Of Form).Reverse.ToList
-            Open.Dispose()
+        ' Setting a default instance to Nothing disposes it, hidden dialogs too.
+        For Each Default_Instance As Reflection.PropertyInfo In Forms.Forms.GetType.GetProperties
+            Default_Instance.SetValue(Forms.Forms, Nothing)
         Next
         Assert.Null(Unexpected)
         Assert.Empty(Pending)
