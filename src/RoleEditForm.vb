@@ -120,7 +120,8 @@ Public Class RoleEditForm
         End If
         PrintL("新建角色ID[" & My_New_Role_ID.ToString & "]")
         Dim My_Role_X As My_Role_Type = Nothing
-        My_Role_X.ExData = New ArrayList
+        ' One empty value per extra title, as 新增数据列 keeps ExData aligned.
+        My_Role_X.ExData = ArrayList.Repeat("", vData_Title.Length - 4)
         My_Role_X.ID = My_New_Role_ID
         vData_Role.Add(My_Role_X)
         PrintL("成功")
