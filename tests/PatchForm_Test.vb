@@ -59,6 +59,38 @@ Public Class PatchForm_Test
     End Sub
 
     <Fact>
+    Public Sub The_Game_Folder_Is_Chosen_By_Hand()
+        Cloud.Put("aplication-dnf-path", "", Text.Encoding.Unicode)
+        Open_Patch_Manager()
+        Dim Choose_Game As Action(Of Form) =
+            Sub(Dialog)
+                ' The choice as a click in Mono's folder tree leaves it: its dialog's SelectedPath.
+                Dim Tree As TreeView = Dialog.Controls.OfType(Of TreeView).Single
+                CType(Tree.GetType.GetField("parentDialog", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Tree), FolderBrowserDialog).SelectedPath = Game
+                Dialog.Controls.OfType(Of Button).Single(Function(Each_Button) Each_Button.Text = "OK").PerformClick()
+            End Sub
+        Answer(Choose_Game)
+        Patch_Manager.Button1.PerformClick()
+        Assert.Equal(Game, Patch_Manager.TextBox1.Text)
+        Assert.True(Patch_Manager.RadioButton2.Checked)
+        Assert.Contains("设置成功", Patch_Manager.TextBox2.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Refresh_Buttons_Reload_The_Three_Lists()
+        Open_Patch_Manager()
+        Cloud.Put("tester-patch-list", "界面补丁{PatchSplitFlag}ui.npk" & vbNewLine & "字体补丁{PatchSplitFlag}font.npk" & vbNewLine)
+        Cloud.Put("resourcespath-list", "[info]" & vbCrLf & "count=2" & vbCrLf & "[list0]" & vbCrLf & "name=语音包" & vbCrLf & "[list1]" & vbCrLf & "name=字体包" & vbCrLf)
+        Cloud.Put("tester-dnfcfg-update", "2022,1,2,3,4,5")
+        Patch_Manager.Button2.PerformClick()
+        Patch_Manager.Button5.PerformClick()
+        Patch_Manager.Button10.PerformClick()
+        Assert.Equal({"界面补丁", "字体补丁"}, Patch_Manager.ListBox1.Items.Cast(Of String))
+        Assert.Equal({"语音包", "字体包"}, Patch_Manager.ListBox2.Items.Cast(Of String))
+        Assert.Equal("2022-01-02 03:04", Patch_Manager.Label2.Text)
+    End Sub
+
+    <Fact>
     Public Sub Deploy_Puts_Patches_And_Config_In_Place()
         Open_Patch_Manager()
         Patch_Manager.RadioButton6.Checked = True

@@ -38,6 +38,15 @@ Public Class RoleEditForm_Test
     End Sub
 
     <Fact>
+    Public Sub No_Role_Is_Added_While_Two_Roles_Share_An_ID()
+        Open_Ledger("ID	职业	等级	名称", "1	剑魂	60	小明", "1	鬼泣	55	小红")
+        Answer(DialogResult.OK)
+        Ledger.新增角色ToolStripMenuItem.PerformClick()
+        Assert.Equal(2, Code.vData_Role.Count)
+        Assert.EndsWith("角色ID[1]重复", IO.File.ReadAllLines(Code.Log_File).Last)
+    End Sub
+
+    <Fact>
     Public Sub A_Role_Is_Deleted_Only_With_The_Confirm_Word()
         Open_Ledger("ID	职业	等级	名称", "1	剑魂	60	小明", "2	鬼泣	55	小红")
         Ledger.DataGridView1.ClearSelection()
