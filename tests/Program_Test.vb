@@ -36,7 +36,7 @@ Public MustInherit Class Program_Test
     End Function
 
     ''' <summary>
-    ''' Xvfb has no window manager to activate a window, so the test raises Activated as one would.
+    ''' The tests run Xvfb without a window manager, so they raise Activated as one would.
     ''' </summary>
     Protected Sub Activate(ByVal Window As Form)
         GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Window, {EventArgs.Empty})
@@ -84,7 +84,8 @@ Public MustInherit Class Program_Test
         Unanswered_Since = Date.MaxValue
         Dim Next_Answer As Object = Pending.Dequeue()
         If TypeOf Next_Answer Is [Delegate] Then
-            ' Runs on a timer of its own after this tick, so that the dialogs it opens are answered, and no other answer is given until it has started.
+            ' Runs on a timer of its own after this tick, so that the dialogs it opens are answered;
+            ' no other answer is given until it has started.
             Action_Pending = True
             Dim Runner As New Timer With {.Interval = 1}
             AddHandler Runner.Tick, Sub()
@@ -93,7 +94,6 @@ Public MustInherit Class Program_Test
                                         CType(Next_Answer, [Delegate]).DynamicInvoke(Dialog)
                                     End Sub
             Runner.Start()
-
             Exit Sub
         End If
         Answered.Add(Dialog)
@@ -117,7 +117,6 @@ Public MustInherit Class Program_Test
 
     Private Sub Record_Exception(sender As Object, e As Threading.ThreadExceptionEventArgs)
         Unexpected = e.Exception.ToString
-
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
