@@ -15,6 +15,8 @@ Public MustInherit Class Program_Test
     Private Action_Pending As Boolean
     Private Unanswered_Since As Date = Date.MaxValue
     Private WithEvents Answer_Timer As New Timer With {.Interval = 50}
+    ' Mono's own flag, set once a window has loaded and been shown: no dialog is answered while it loads.
+    Private Shared ReadOnly Shown_Raised As Reflection.FieldInfo = GetType(Form).GetField("shown_raised", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
 
     Protected Sub New()
         ' An exception in the program's handlers fails the test instead of ending the program.
@@ -67,8 +69,6 @@ Public MustInherit Class Program_Test
     End Sub
 
     Private Sub Answer_Dialog()
-        ' Mono's own flag, set once a window has loaded and been shown: no dialog is answered while it loads.
-        Dim Shown_Raised As Reflection.FieldInfo = GetType(Form).GetField("shown_raised", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
         Dim Dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Shown_Raised.GetValue(f) AndAlso Not Answered.Contains(f))
         If Dialog Is Nothing Or Action_Pending Then Exit Sub
         If Pending.Count = 0 Then
