@@ -137,7 +137,7 @@ Public Class GamePatch
             If Not Directory.Exists(vPath) Then
                 Return False
             Else
-                Dim vParts() As String = Split(vPath, "\")
+                Dim vParts() As String = Split(Replace(vPath, "/", "\"), "\")
                 If vParts.Length < 2 Then
                     Return False
                 Else
@@ -255,6 +255,7 @@ Select_new:
                                              "/detail", vres_file_list, Nothing, Nothing, False, 60000, True)
         Catch ex As Exception
             MsgBox("配置错误，请联系管理员")
+            Exit Sub
         End Try
 
         Me.Invoke(New invoker_string(AddressOf PF), "解析清单")

@@ -752,6 +752,7 @@ Public Class PatchForm
                 My.Computer.Network.DownloadFile("http://oss-dnf.example/" & i.Key & "/detail", localfile, Nothing, Nothing, False, 60000, True)
             Catch ex As Exception
                 MsgBox("配置错误，请联系管理员")
+                Continue For
             End Try
 
             Me.Invoke(New invoker_string(AddressOf printf), "解析清单" & vbNewLine)

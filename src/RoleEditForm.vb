@@ -634,6 +634,7 @@ Public Class RoleEditForm
                     Next
                 Next
             End With
+            Show_Role_List()
             ' The workbook is discarded without a save prompt.
             objExcel.DisplayAlerts = False
             objExcel.Quit()

@@ -16,13 +16,21 @@ Friend Module Cloud
             Dim Exe As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "OssServer.exe")
             Server = Process.Start(New ProcessStartInfo("mono", """" & Exe & """ """ & Folder & """ " & Port) With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Server.StandardOutput.ReadLine()
-            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() Server.Kill()
             Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & Port)
         End If
         For Each Old As String In IO.Directory.GetFileSystemEntries(Folder)
             If IO.Directory.Exists(Old) Then IO.Directory.Delete(Old, True) Else IO.File.Delete(Old)
         Next
     End Sub
+
+    ''' <summary>Stops the server after the tests that use it: under Mono the test host ends without ProcessExit.</summary>
+    Public Class Server_Stop
+        Implements IDisposable
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Server?.Kill()
+            Server = Nothing
+        End Sub
+    End Class
 
     Public Sub Put(ByVal Name As String, ByVal Text As String, Optional ByVal Encoding As Text.Encoding = Nothing)
         Dim File As String = IO.Path.Combine(Folder, Name)

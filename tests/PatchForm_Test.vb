@@ -1,5 +1,6 @@
 Public Class PatchForm_Test
     Inherits Program_Test
+    Implements IClassFixture(Of Cloud.Server_Stop)
 
     ' The game is a host program: its stand-in is a folder named 地下城与勇士 with ImagePacks2 and SoundPacks.
     Private ReadOnly Game As String = IO.Path.Combine(IO.Path.GetTempPath(), "dnf-game-" & Guid.NewGuid.ToString("N"), "地下城与勇士")
@@ -39,6 +40,15 @@ Public Class PatchForm_Test
         Return If(IO.File.Exists(File), IO.File.ReadAllText(File), Nothing)
     End Function
 
+    Private Function Choose_Folder(ByVal Folder As String) As Action(Of Form)
+        Return Sub(Dialog)
+                   ' The choice as a click in Mono's folder tree leaves it: its dialog's SelectedPath.
+                   Dim Tree As TreeView = Dialog.Controls.OfType(Of TreeView).Single
+                   CType(Tree.GetType.GetField("parentDialog", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Tree), FolderBrowserDialog).SelectedPath = Folder
+                   Dialog.Controls.OfType(Of Button).Single(Function(Each_Button) Each_Button.Text = "OK").PerformClick()
+               End Sub
+    End Function
+
     <Fact>
     Public Sub First_Activation_Finds_The_Game_And_Loads_The_Lists()
         Open_Patch_Manager()
@@ -62,14 +72,7 @@ Public Class PatchForm_Test
     Public Sub The_Game_Folder_Is_Chosen_By_Hand()
         Cloud.Put("aplication-dnf-path", "", Text.Encoding.Unicode)
         Open_Patch_Manager()
-        Dim Choose_Game As Action(Of Form) =
-            Sub(Dialog)
-                ' The choice as a click in Mono's folder tree leaves it: its dialog's SelectedPath.
-                Dim Tree As TreeView = Dialog.Controls.OfType(Of TreeView).Single
-                CType(Tree.GetType.GetField("parentDialog", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Tree), FolderBrowserDialog).SelectedPath = Game
-                Dialog.Controls.OfType(Of Button).Single(Function(Each_Button) Each_Button.Text = "OK").PerformClick()
-            End Sub
-        Answer(Choose_Game)
+        Answer(Choose_Folder(Game))
         Patch_Manager.Button1.PerformClick()
         Assert.Equal(Game, Patch_Manager.TextBox1.Text)
         Assert.True(Patch_Manager.RadioButton2.Checked)
@@ -98,6 +101,22 @@ Public Class PatchForm_Test
         Assert.Equal("UI", Game_File("ImagePacks2", "ui.npk"))
         Assert.Equal("cloud config", IO.File.ReadAllText(Config_File))
         Assert.Equal(New Date(2020, 5, 6, 7, 8, 0), IO.File.GetLastWriteTime(Config_File))
+        Wait_For(Function() Patch_Manager.TextBox2.Text.Contains("下载结束"))
+        Assert.Equal("A", Game_File("SoundPacks", "voice_a.npk"))
+        Assert.Equal("B", Game_File("ImagePacks2", "voice_b.npk"))
+    End Sub
+
+    <Fact>
+    Public Sub Deploy_Skips_A_Client_Patch_Whose_List_Is_Missing()
+        Cloud.Put("resourcespath-list", "[info]" & vbCrLf & "count=2" & vbCrLf & "[list0]" & vbCrLf & "name=字体包" & vbCrLf & "key=font" & vbCrLf & "[list1]" & vbCrLf & "name=语音包" & vbCrLf & "key=voice" & vbCrLf)
+        Open_Patch_Manager()
+        Patch_Manager.RadioButton6.Checked = True
+        ' The download thread shows the message while this thread still writes the log. Mono's X11
+        ' driver can hang when the log scrolls meanwhile, so it is made tall enough not to scroll.
+        Patch_Manager.TextBox2.Clear()
+        Patch_Manager.TextBox2.Height = 2000
+        Answer(DialogResult.OK)
+        Patch_Manager.Button6.PerformClick()
         Wait_For(Function() Patch_Manager.TextBox2.Text.Contains("下载结束"))
         Assert.Equal("A", Game_File("SoundPacks", "voice_a.npk"))
         Assert.Equal("B", Game_File("ImagePacks2", "voice_b.npk"))
@@ -185,6 +204,21 @@ Public Class PatchForm_Test
         Patch_Manager.Button4.PerformClick()
         Assert.Equal("A", Game_File("SoundPacks", "voice_a.npk"))
         Assert.Equal("B", Game_File("ImagePacks2", "voice_b.npk"))
+    End Sub
+
+    <Fact>
+    Public Sub Client_Patch_Window_Takes_Only_A_Game_Folder()
+        Dim Other As String = IO.Path.Combine(IO.Path.GetDirectoryName(Game), "其他游戏")
+        IO.Directory.CreateDirectory(Other)
+        Open_Patch_Manager()
+        Dim Chosen As String = Nothing
+        Answer(Sub(Dialog) CType(Dialog, GamePatch).Button1.PerformClick(), Choose_Folder(Other), DialogResult.OK, Choose_Folder(Game),
+               Sub(Dialog)
+                   Chosen = CType(Dialog, GamePatch).TextBox1.Text
+                   Dialog.Close()
+               End Sub)
+        Patch_Manager.Button4.PerformClick()
+        Assert.Equal(Game, Chosen)
     End Sub
 
     <Fact>

@@ -63,6 +63,8 @@ Public MustInherit Class Program_Test
     Private Sub Answer_Timer_Tick(sender As Object, e As EventArgs) Handles Answer_Timer.Tick
         Try
             Answer_Dialog()
+        Catch ex As InvalidOperationException When ex.Message.StartsWith("Collection was modified")
+            ' A worker thread opened or closed a window meanwhile; the next tick looks again.
         Catch ex As Exception
             Unexpected = ex.ToString
         End Try
@@ -97,7 +99,10 @@ Public MustInherit Class Program_Test
             Exit Sub
         End If
         Answered.Add(Dialog)
-        If TypeOf Next_Answer Is String Then
+        If Dialog.InvokeRequired Then
+            ' A message box that a worker thread shows is closed on that thread.
+            Dialog.BeginInvoke(New Action(Sub() Dialog.DialogResult = Next_Answer))
+        ElseIf TypeOf Next_Answer Is String Then
             Dialog.Controls.OfType(Of TextBox).Single.Text = Next_Answer
             Dialog.DialogResult = DialogResult.OK
         Else
