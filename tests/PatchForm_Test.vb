@@ -32,7 +32,6 @@ Public Class PatchForm_Test
         Patch_Manager = Open_Form(Of PatchForm)()
         Activate(Patch_Manager)
         Wait_For(Function() Patch_Manager.TextBox2.Text.Contains("配置文件检测完毕"))
-
     End Sub
 
     Private Function Game_File(ByVal Folder As String, ByVal Name As String) As String
