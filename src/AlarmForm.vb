@@ -14,11 +14,11 @@ Public Class AlarmForm
         Dim list As ArrayList = New ArrayList
         PrintL("删除任务")
         Dim tmp As String = "是否删除下列任务：" & vbCrLf & "----------" & vbCrLf
-        ' Copies the selected entries out before removing any, because grid row indexes match
-        ' positions in vData_Alarm only while that list is unchanged.
+        ' Copies the selected entries out before removing any. Each row's Tag is its task, since
+        ' grid row indexes no longer match positions in vData_Alarm once the grid is sorted.
         For w = this.SelectedRows.Count - 1 To 0 Step -1
-            tmp += vData_Alarm(this.SelectedRows.Item(w).Index).Name + vbCrLf
-            list.Add(vData_Alarm(this.SelectedRows.Item(w).Index))
+            tmp += this.SelectedRows.Item(w).Tag.Name + vbCrLf
+            list.Add(this.SelectedRows.Item(w).Tag)
         Next
         tmp += vbCrLf + "数据删除后无法恢复，确认删除请键入[立即删除]" & vbCrLf
         ' InputBox returns an empty string on cancel, so only the exact phrase deletes; anything
@@ -50,7 +50,7 @@ Public Class AlarmForm
                 ' Partial days round up: 36 hours left is 129600 / 86400 = 1.5, shown as 2.
                 tmp_date_str = Math.Ceiling(DateDiff(DateInterval.Second, Now, i.End_date) / 86400)
             End If
-            DataGridView1.Rows.Add(i.Name, i.Info, Format(i.Start_date, "yyyy-MM-dd"), Format(i.End_date, "yyyy-MM-dd"), tmp_date_str)
+            DataGridView1.Rows(DataGridView1.Rows.Add(i.Name, i.Info, Format(i.Start_date, "yyyy-MM-dd"), Format(i.End_date, "yyyy-MM-dd"), tmp_date_str)).Tag = i
         Next
 
         ' Rebuilds the main window's list in the same order as the grid.

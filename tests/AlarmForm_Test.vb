@@ -29,8 +29,10 @@ Public Class AlarmForm_Test
         Tasks.删除任务ToolStripMenuItem.PerformClick()
         Assert.Equal(2, Code.vData_Alarm.Count)
 
+        ' Sorted by end date, as a click on its header sorts it, the old task comes first.
+        Tasks.DataGridView1.Sort(Tasks.DataGridView1.Columns(3), ComponentModel.ListSortDirection.Ascending)
         Tasks.DataGridView1.ClearSelection()
-        Tasks.DataGridView1.Rows(1).Selected = True
+        Tasks.DataGridView1.Rows(0).Selected = True
         Answer("立即删除")
         Tasks.删除任务ToolStripMenuItem.PerformClick()
         Assert.Equal("周常", Code.vData_Alarm.Single.Name)
