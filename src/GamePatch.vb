@@ -235,7 +235,7 @@ Select_new:
                 sDir = vArray(i)
                 sFiles = Directory.GetFiles(sDir)
                 For Each sFile In sFiles
-                    If InStr(Path.GetFileName(sFile), rData(ListBox1.SelectedIndex).Key) = 1 Then
+                    If rData(ListBox1.SelectedIndex).Key <> "" AndAlso InStr(Path.GetFileName(sFile), rData(ListBox1.SelectedIndex).Key) = 1 Then
                         PF("Unpatch " & sFile)
                         File.Delete(sFile)
                     End If

@@ -639,7 +639,7 @@ Public Class PatchForm
                         printf("准备删除补丁..." & vbNewLine)
                         Dim fileEntries As String() = IO.Directory.GetFiles(vpath & "\ImagePacks2")
                         For Each fileName As String In fileEntries
-                            If InStr(IO.Path.GetFileName(fileName), YunResData(j_i).Key) = 1 Then
+                            If YunResData(j_i).Key <> "" AndAlso InStr(IO.Path.GetFileName(fileName), YunResData(j_i).Key) = 1 Then
                                 Try
                                     printf("尝试删除" & IO.Path.GetFileName(fileName) & "...")
                                     IO.File.Delete(fileName)
@@ -653,7 +653,7 @@ Public Class PatchForm
 
                         fileEntries = IO.Directory.GetFiles(vpath & "\SoundPacks")
                         For Each fileName As String In fileEntries
-                            If InStr(IO.Path.GetFileName(fileName), YunResData(j_i).Key) = 1 Then
+                            If YunResData(j_i).Key <> "" AndAlso InStr(IO.Path.GetFileName(fileName), YunResData(j_i).Key) = 1 Then
                                 Try
                                     printf("尝试删除" & IO.Path.GetFileName(fileName) & "...")
                                     IO.File.Delete(fileName)

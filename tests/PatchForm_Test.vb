@@ -121,11 +121,15 @@ Public Class PatchForm_Test
         Assert.Equal("B", Game_File("ImagePacks2", "voice_b.npk"))
     End Sub
 
+    ' A client patch without a key, the first in the list, names no file of the game.
+    Private Const List_With_A_Keyless_Patch As String = "[info]" & vbCrLf & "count=2" & vbCrLf & "[list0]" & vbCrLf & "name=字体包" & vbCrLf & "[list1]" & vbCrLf & "name=语音包" & vbCrLf & "key=voice" & vbCrLf
+
     <Fact>
     Public Sub Clear_Removes_The_Patch_Files()
-        For Each Name As String In {"ImagePacks2/ui.npk", "ImagePacks2/voice_b.npk", "SoundPacks/voice_a.npk", "ImagePacks2/other.npk"}
+        For Each Name As String In {"ImagePacks2/ui.npk", "ImagePacks2/voice_b.npk", "SoundPacks/voice_a.npk", "ImagePacks2/other.npk", "SoundPacks/other.npk"}
             IO.File.WriteAllText(IO.Path.Combine(Game, Name), "old")
         Next
+        Cloud.Put("resourcespath-list", List_With_A_Keyless_Patch)
         Open_Patch_Manager()
         Patch_Manager.RadioButton6.Checked = True
         Patch_Manager.Button7.PerformClick()
@@ -133,6 +137,7 @@ Public Class PatchForm_Test
         Assert.Null(Game_File("ImagePacks2", "voice_b.npk"))
         Assert.Null(Game_File("SoundPacks", "voice_a.npk"))
         Assert.Equal("old", Game_File("ImagePacks2", "other.npk"))
+        Assert.Equal("old", Game_File("SoundPacks", "other.npk"))
     End Sub
 
     <Fact>
@@ -225,8 +230,13 @@ Public Class PatchForm_Test
         For Each Name As String In {"ImagePacks2/voice_b.npk", "SoundPacks/voice_a.npk", "SoundPacks/other.npk"}
             IO.File.WriteAllText(IO.Path.Combine(Game, Name), "old")
         Next
+        Cloud.Put("resourcespath-list", List_With_A_Keyless_Patch)
         Open_Patch_Manager()
-        Answer(Sub(Dialog) CType(Dialog, GamePatch).Button4.PerformClick(), DialogResult.Yes, Sub(Dialog) Dialog.Close())
+        Answer(Sub(Dialog) CType(Dialog, GamePatch).Button4.PerformClick(), DialogResult.Yes,
+               Sub(Dialog)
+                   CType(Dialog, GamePatch).ListBox1.SelectedIndex = 1
+                   CType(Dialog, GamePatch).Button4.PerformClick()
+               End Sub, DialogResult.Yes, Sub(Dialog) Dialog.Close())
         Patch_Manager.Button4.PerformClick()
         Assert.Null(Game_File("ImagePacks2", "voice_b.npk"))
         Assert.Null(Game_File("SoundPacks", "voice_a.npk"))
