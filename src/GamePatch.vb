@@ -268,7 +268,12 @@ Select_new:
                 Me.Invoke(New invoker_string(AddressOf PF), "[" & dcou.ToString & "/" & thread_Count & "]下载文件[" & str(2) & "]")
                 Dim vDest As String = thread_Dest_Directory & "\" & str(1) & "\" & str(2)
                 If Not IsInsideFolder(thread_Dest_Directory, vDest) Then Continue For
-                My.Computer.Network.DownloadFile(str(0) & "/" & thread_key & "/" & str(2), vDest, Nothing, Nothing, False, 60000, True)
+                Try
+                    My.Computer.Network.DownloadFile(str(0) & "/" & thread_key & "/" & str(2), vDest, Nothing, Nothing, False, 60000, True)
+                Catch ex As Exception
+                    Me.Invoke(New invoker_string(AddressOf PF), "Error[" & ex.Message & "]")
+                    Exit Sub
+                End Try
             End If
         Next
         Me.Invoke(New invoker_string(AddressOf PF), "下载结束")

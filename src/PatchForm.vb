@@ -766,7 +766,11 @@ Public Class PatchForm
                     Me.Invoke(New invoker_string(AddressOf printf), "[" & z_i.ToString & "/" & i.Count & "]下载文件[" & resinfo(2) & "]" & vbNewLine)
                     Dim vdest As String = thread_Dest_Directory & "\" & resinfo(1) & "\" & resinfo(2)
                     If IsInsideFolder(thread_Dest_Directory, vdest) Then
-                        My.Computer.Network.DownloadFile(resinfo(0) & "/" & i.Key & "/" & resinfo(2), vdest, Nothing, Nothing, False, 60000, True)
+                        Try
+                            My.Computer.Network.DownloadFile(resinfo(0) & "/" & i.Key & "/" & resinfo(2), vdest, Nothing, Nothing, False, 60000, True)
+                        Catch ex As Net.WebException
+                            Me.Invoke(New invoker_string(AddressOf printf), "失败" & vbNewLine)
+                        End Try
                     Else
                         Me.Invoke(New invoker_string(AddressOf printf), "失败" & vbNewLine)
                     End If

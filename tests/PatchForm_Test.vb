@@ -106,8 +106,9 @@ Public Class PatchForm_Test
     End Sub
 
     <Fact>
-    Public Sub Deploy_Skips_A_Client_Patch_Whose_List_Is_Missing()
+    Public Sub Deploy_Goes_On_Past_A_Missing_Patch_List_Or_File()
         Cloud.Put("resourcespath-list", "[info]" & vbCrLf & "count=2" & vbCrLf & "[list0]" & vbCrLf & "name=字体包" & vbCrLf & "key=font" & vbCrLf & "[list1]" & vbCrLf & "name=语音包" & vbCrLf & "key=voice" & vbCrLf)
+        Cloud.Put("voice/detail", "http://oss-dnf.example|SoundPacks|missing.npk" & vbCrLf & "http://oss-dnf.example|SoundPacks|voice_a.npk" & vbCrLf & "http://oss-dnf.example|ImagePacks2|voice_b.npk" & vbCrLf)
         Open_Patch_Manager()
         Patch_Manager.RadioButton6.Checked = True
         ' The download thread shows the message while this thread still writes the log. Mono's X11
@@ -117,6 +118,7 @@ Public Class PatchForm_Test
         Answer(DialogResult.OK)
         Patch_Manager.Button6.PerformClick()
         Wait_For(Function() Patch_Manager.TextBox2.Text.Contains("下载结束"))
+        Assert.Contains("下载文件[missing.npk]" & vbNewLine & "失败", Patch_Manager.TextBox2.Text)
         Assert.Equal("A", Game_File("SoundPacks", "voice_a.npk"))
         Assert.Equal("B", Game_File("ImagePacks2", "voice_b.npk"))
     End Sub
@@ -203,6 +205,11 @@ Public Class PatchForm_Test
         Answer(Sub(Dialog) CType(Dialog, GamePatch).Button3.PerformClick(), DialogResult.Yes,
                Sub(Dialog)
                    Wait_For(Function() CType(Dialog, GamePatch).Log.Text = "下载结束")
+                   Cloud.Put("voice/detail", "http://oss-dnf.example|SoundPacks|missing.npk" & vbCrLf)
+                   CType(Dialog, GamePatch).Button3.PerformClick()
+               End Sub, DialogResult.Yes,
+               Sub(Dialog)
+                   Wait_For(Function() CType(Dialog, GamePatch).Log.Text.StartsWith("Error["))
                    Dialog.Close()
                End Sub)
         Patch_Manager.Button4.PerformClick()
