@@ -168,6 +168,7 @@ Public Class PatchForm
                 Dim list_temp() As String
 
                 list_temp = Split(filelist(filelist_i), PatchSPT, -1, CompareMethod.Binary)
+                If list_temp.Length < 2 Then Continue For
 
                 YunPatchData(filelist_i).str1 = list_temp(0)
                 YunPatchData(filelist_i).str2 = list_temp(1)

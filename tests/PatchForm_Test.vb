@@ -50,6 +50,7 @@ Public Class PatchForm_Test
 
     <Fact>
     Public Sub First_Activation_Finds_The_Game_And_Loads_The_Lists()
+        Cloud.Put("tester-patch-list", "界面补丁{PatchSplitFlag}ui.npk" & vbNewLine & vbNewLine)
         Open_Patch_Manager()
         Assert.Equal(Game, Patch_Manager.TextBox1.Text.Replace("\", "/"))
         Assert.Equal({"界面补丁"}, Patch_Manager.ListBox1.Items.Cast(Of String))
