@@ -247,6 +247,9 @@ Public Class RoleEditForm
                             My_Temp_Role.ExData.RemoveAt(I - 4)
                             vData_Role(J) = My_Temp_Role
                         Next
+                        ' The binding follows its column, and is lost with it.
+                        If vData_Shortcut = I Then vData_Shortcut = -1
+                        If vData_Shortcut > I Then vData_Shortcut -= 1
                         PrintL("成功")
                     Else
                         PrintL("取消")

@@ -134,6 +134,24 @@ Public Class RoleEditForm_Test
     End Sub
 
     <Fact>
+    Public Sub The_Bound_Column_Follows_When_A_Column_Is_Deleted()
+        Open_Ledger("ID	职业	等级	名称	武器	备注	称号", "1	剑魂	60	小明	光剑	周常	勇者")
+        Answer("备注", DialogResult.OK)
+        Ledger.绑定列ToolStripMenuItem.PerformClick()
+        Answer("武器", DialogResult.Yes)
+        Ledger.删除数据列ToolStripMenuItem.PerformClick()
+        Select_Cells(0, 0)
+        Ledger.快捷1ToolStripMenuItem.PerformClick()
+        Assert.Equal("周常快捷1", Column_Values(3))
+
+        Answer("备注", DialogResult.Yes)
+        Ledger.删除数据列ToolStripMenuItem.PerformClick()
+        Answer(DialogResult.OK)
+        Ledger.快捷1ToolStripMenuItem.PerformClick()
+        Assert.Equal("勇者", Column_Values(3))
+    End Sub
+
+    <Fact>
     Public Sub Sorting_Gives_New_IDs_That_Holdings_Follow()
         Open_Ledger("ID	职业	等级	名称", "1	剑魂	60	小明", "2	鬼泣	55	小红")
         IO.File.WriteAllLines(Code.Data_File, {"1	7	1", "2	8	1"})
