@@ -28,6 +28,7 @@ Public Class GamePatch
         PF("Get aplication-dnf-path")
         If Download_File("aplication-dnf-path", vTmpFile) Then
             Dim vTmp As String = File.ReadAllText(vTmpFile, Encoding.Unicode)
+            File.Delete(vTmpFile)
             Dim vLines() As String = Split(vTmp, vbNewLine)
 
             Dim vFields() As String
@@ -55,6 +56,7 @@ Public Class GamePatch
                                 startdir_key = rootkey.OpenSubKey(vFields(2), False)
                                 If startdir_key IsNot Nothing Then
                                     startdir = Replace(startdir_key.GetValue(vFields(3), "").ToString, "\\", "\")
+                                    startdir_key.Close()
                                     If CheckPath(startdir) = True Then
                                         Return startdir
                                     End If
@@ -111,7 +113,7 @@ Public Class GamePatch
         PF("Get resourcespath-list")
         If Download_File("resourcespath-list", resourcespath_list_file) Then
             Me.ListBox1.Items.Clear()
-            If Not IsNumeric(ReadINI(resourcespath_list_file, "info", "count", "", 256)) Then Exit Sub
+            If Not IsNumeric(ReadINI(resourcespath_list_file, "info", "count", "", 256)) Then File.Delete(resourcespath_list_file) : Exit Sub
             Dim j As Integer = CInt(ReadINI(resourcespath_list_file, "info", "count", "", 256))
             ReDim rData(j - 1)
             Dim i As Integer
@@ -124,6 +126,7 @@ Public Class GamePatch
                 Me.ListBox1.Items.Add(rData(i).Name)
             Next
             If Me.ListBox1.Items.Count > 0 Then Me.ListBox1.SelectedIndex = 0
+            File.Delete(resourcespath_list_file)
         End If
     End Sub
 
@@ -272,10 +275,12 @@ Select_new:
                     My.Computer.Network.DownloadFile(str(0) & "/" & thread_key & "/" & str(2), vDest, Nothing, Nothing, False, 60000, True)
                 Catch ex As Exception
                     Me.Invoke(New invoker_string(AddressOf PF), "Error[" & ex.Message & "]")
+                    File.Delete(vres_file_list)
                     Exit Sub
                 End Try
             End If
         Next
+        File.Delete(vres_file_list)
         Me.Invoke(New invoker_string(AddressOf PF), "下载结束")
     End Sub
 

@@ -99,6 +99,7 @@ Public Class PatchForm
 
                                 If downpath IsNot Nothing Then
                                     alldir_temp = downpath.GetValue(cmd_temp(3), "").ToString
+                                    downpath.Close()
                                     If CheckGamePath(alldir_temp) = True Then
                                         TextBox1.Text = alldir_temp
                                         printf("找到DNF安装路径" & vbNewLine)
@@ -432,6 +433,7 @@ Public Class PatchForm
             vstr1 = IO.Path.GetTempFileName
             IO.File.WriteAllText(vstr1, vmeta)
             Internet.Send_File_To_OSS(vstr1, Code.EDITING_YUN_USER & "-dnfcfg-update")
+            IO.File.Delete(vstr1)
             Internet.Send_File_To_OSS(localfile, Code.EDITING_YUN_USER & "-dnfcfg")
             printf("配置文件上传结束" & vbNewLine)
             find_cfg()
@@ -447,8 +449,7 @@ Public Class PatchForm
 
 
                 printf("下载配置文件..." & vbNewLine)
-                Internet.Download_File(Code.EDITING_YUN_USER & "-dnfcfg", localfile)
-                IO.File.SetLastWriteTime(localfile, ostr)
+                If Internet.Download_File(Code.EDITING_YUN_USER & "-dnfcfg", localfile) = True Then IO.File.SetLastWriteTime(localfile, ostr) Else printf("下载配置文件失败" & vbNewLine)
                 find_cfg()
                 printl()
             End If
@@ -538,8 +539,7 @@ Public Class PatchForm
             printf("下载" & vbNewLine)
 
             printf("下载配置文件..." & vbNewLine)
-            Internet.Download_File(Code.EDITING_YUN_USER & "-dnfcfg", localfile)
-            IO.File.SetLastWriteTime(localfile, CDate(Label2.Text))
+            If Internet.Download_File(Code.EDITING_YUN_USER & "-dnfcfg", localfile) = True Then IO.File.SetLastWriteTime(localfile, CDate(Label2.Text)) Else printf("下载配置文件失败" & vbNewLine)
         Else
             printf("禁用" & vbNewLine)
         End If
@@ -778,6 +778,7 @@ Public Class PatchForm
                 End If
             Next
         Next
+        IO.File.Delete(localfile)
 
         Me.Invoke(New invoker_string(AddressOf printf), "下载结束" & vbNewLine)
 
@@ -795,7 +796,7 @@ Public Class PatchForm
     End Function
 
     Private Sub PatchForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        If tThread.ThreadState = ThreadState.Running Then
+        If tThread.IsAlive Then
             tThread.Abort()
         End If
     End Sub

@@ -552,7 +552,9 @@ Public Class RoleEditForm
             End If
 
             ' Edits only the title of the selected extra column, which is title index column + 1.
-            vData_Title(change_list(0) + 1) = InputBox("修改列标题", "修改警告", vData_Title(change_list(0) + 1))
+            ' A blank title (Cancel too) or one that exists leaves it as it was.
+            Dim New_Title As String = InputBox("修改列标题", "修改警告", vData_Title(change_list(0) + 1)).Trim
+            If New_Title <> "" And Array.IndexOf(vData_Title, New_Title) = -1 Then vData_Title(change_list(0) + 1) = New_Title
 
             Show_Data()
         End With
