@@ -255,7 +255,8 @@ Public Class PatchForm
                 onlinedatetime = New DateTime(CInt(datestr(0)), CInt(datestr(1)), CInt(datestr(2)), CInt(datestr(3)), CInt(datestr(4)), CInt(datestr(5)))
                 Label2.Text = date2string(onlinedatetime)
 
-                If onlinedatetime > localdatetime Then
+                ' Compared to the minute, as the labels show them and a download stamps the local file.
+                If date2string(onlinedatetime) > date2string(localdatetime) Then
                     RadioButton9.Checked = True
                 Else
                     RadioButton10.Checked = True
