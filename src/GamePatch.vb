@@ -89,6 +89,7 @@ Public Class GamePatch
             Next
 
         Else
+            File.Delete(vTmpFile)
             MsgBox("无法下载DNF路径清单，请手工指定DNF文件夹")
         End If
         Return ""
@@ -126,8 +127,8 @@ Public Class GamePatch
                 Me.ListBox1.Items.Add(rData(i).Name)
             Next
             If Me.ListBox1.Items.Count > 0 Then Me.ListBox1.SelectedIndex = 0
-            File.Delete(resourcespath_list_file)
         End If
+        File.Delete(resourcespath_list_file)
     End Sub
 
     Private Function CheckPath(Optional vPath As String = "-VelteVan") As Boolean

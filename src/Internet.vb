@@ -3,17 +3,22 @@ Module Internet
     Public Const OSS_URL As String = "http://oss-dnf.example/"
 
     ''' <summary>
-    ''' Fetches a file of the cloud storage into File; False when that fails.
+    ''' Fetches a file of the cloud storage into File; False when that fails, and File stays as it
+    ''' was: the download goes to a temporary file first, since a failed one deletes what it wrote.
     ''' </summary>
     Public Function Download_File(ByVal Name As String, ByVal File As String) As Boolean
+        Dim Temp As String = IO.Path.GetTempFileName
         Try
             Using Client As New Net.WebClient
-                Client.DownloadFile(OSS_URL & Name, File)
+                Client.DownloadFile(OSS_URL & Name, Temp)
             End Using
+            IO.File.Copy(Temp, File, True)
             Return True
         Catch ex As Exception
             PrintL("下载[" & Name & "]失败:" & ex.Message)
             Return False
+        Finally
+            IO.File.Delete(Temp)
         End Try
     End Function
 

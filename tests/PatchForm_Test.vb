@@ -159,6 +159,12 @@ Public Class PatchForm_Test
         Patch_Manager.Button9.PerformClick()
         Assert.Equal("local config", IO.File.ReadAllText(Config_File))
         Assert.Equal(New Date(2021, 3, 4, 5, 6, 0), IO.File.GetLastWriteTime(Config_File))
+
+        ' A download that fails leaves the local file as it was.
+        IO.File.Delete(IO.Path.Combine(Cloud.Folder, "tester-dnfcfg"))
+        Answer(DialogResult.Yes)
+        Patch_Manager.Button9.PerformClick()
+        Assert.Equal("local config", IO.File.ReadAllText(Config_File))
     End Sub
 
     <Fact>
