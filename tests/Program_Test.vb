@@ -11,6 +11,7 @@ Public MustInherit Class Program_Test
 
     Private ReadOnly Pending As New Queue(Of Object)
     Private ReadOnly Answered As New HashSet(Of Form)
+    Private ReadOnly Acting As New HashSet(Of Form)
     Private Unexpected As String
     Private Action_Pending As Boolean
     Private Unanswered_Since As Date = Date.MaxValue
@@ -71,7 +72,7 @@ Public MustInherit Class Program_Test
     End Sub
 
     Private Sub Answer_Dialog()
-        Dim Dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Shown_Raised.GetValue(f) AndAlso Not Answered.Contains(f))
+        Dim Dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Shown_Raised.GetValue(f) AndAlso Not Answered.Contains(f) AndAlso Not Acting.Contains(f))
         If Dialog Is Nothing Or Action_Pending Then Exit Sub
         If Pending.Count = 0 Then
             ' A dialog that no answer was given for is cancelled after five seconds, and fails the test.
@@ -87,13 +88,18 @@ Public MustInherit Class Program_Test
         Dim Next_Answer As Object = Pending.Dequeue()
         If TypeOf Next_Answer Is [Delegate] Then
             ' Runs on a timer of its own after this tick, so that the dialogs it opens are answered;
-            ' no other answer is given until it has started.
+            ' no other answer is given until it has started, nor to its dialog until it has ended.
             Action_Pending = True
             Dim Runner As New Timer With {.Interval = 1}
             AddHandler Runner.Tick, Sub()
                                         Runner.Dispose()
                                         Action_Pending = False
-                                        CType(Next_Answer, [Delegate]).DynamicInvoke(Dialog)
+                                        Acting.Add(Dialog)
+                                        Try
+                                            CType(Next_Answer, [Delegate]).DynamicInvoke(Dialog)
+                                        Finally
+                                            Acting.Remove(Dialog)
+                                        End Try
                                     End Sub
             Runner.Start()
             Exit Sub
