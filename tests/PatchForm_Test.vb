@@ -210,15 +210,13 @@ Public Class PatchForm_Test
     Public Sub Client_Patch_Is_Applied_In_The_Background()
         Open_Patch_Manager()
         Answer(Sub(Dialog) CType(Dialog, GamePatch).Button3.PerformClick(), DialogResult.Yes,
+               Function(Dialog As Form) CType(Dialog, GamePatch).Log.Text = "下载结束",
                Sub(Dialog)
-                   Wait_For(Function() CType(Dialog, GamePatch).Log.Text = "下载结束")
                    Cloud.Put("voice/detail", "http://oss-dnf.example|SoundPacks|missing.npk" & vbCrLf)
                    CType(Dialog, GamePatch).Button3.PerformClick()
                End Sub, DialogResult.Yes,
-               Sub(Dialog)
-                   Wait_For(Function() CType(Dialog, GamePatch).Log.Text.StartsWith("Error["))
-                   Dialog.Close()
-               End Sub)
+               Function(Dialog As Form) CType(Dialog, GamePatch).Log.Text.StartsWith("Error["),
+               Sub(Dialog) Dialog.Close())
         Patch_Manager.Button4.PerformClick()
         Assert.Equal("A", Game_File("SoundPacks", "voice_a.npk"))
         Assert.Equal("B", Game_File("ImagePacks2", "voice_b.npk"))

@@ -47,7 +47,8 @@ Public MustInherit Class Program_Test
 
     ''' <summary>
     ''' Answers the next dialogs in order: a string is typed into an InputBox and OK pressed, a
-    ''' DialogResult closes a message box with that button, and an Action runs on the dialog.
+    ''' DialogResult closes a message box with that button, an Action runs on the dialog, and a
+    ''' condition on the dialog (a Function) holds back the answers after it until it holds.
     ''' </summary>
     Protected Sub Answer(ParamArray Answers() As Object)
         For Each Each_Answer As Object In Answers
@@ -74,17 +75,27 @@ Public MustInherit Class Program_Test
     Private Sub Answer_Dialog()
         Dim Dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Shown_Raised.GetValue(f) AndAlso Not Answered.Contains(f) AndAlso Not Acting.Contains(f))
         If Dialog Is Nothing Or Action_Pending Then Exit Sub
-        If Pending.Count = 0 Then
-            ' A dialog that no answer was given for is cancelled after five seconds, and fails the test.
+        ' A condition is checked on each tick, not waited for: a tick may run inside a call that a
+        ' worker thread waits on, and the worker must go on for the condition to hold.
+        Dim Condition As [Delegate] = TryCast(If(Pending.Count = 0, Nothing, Pending.Peek), [Delegate])
+        If Condition IsNot Nothing AndAlso Condition.Method.ReturnType IsNot GetType(Boolean) Then Condition = Nothing
+        If Pending.Count = 0 OrElse (Condition IsNot Nothing AndAlso Not Condition.DynamicInvoke(Dialog)) Then
+            ' A dialog that no answer was given for, or whose condition does not hold, is cancelled
+            ' after five seconds, and fails the test.
             If Unanswered_Since = Date.MaxValue Then Unanswered_Since = Now
             If Now > Unanswered_Since.AddSeconds(5) Then
                 Unexpected = String.Join(" ", Dialog.Controls.Cast(Of Control).Select(Function(c) c.Text))
+                Pending.Clear()
                 Answered.Add(Dialog)
                 Dialog.DialogResult = DialogResult.Cancel
             End If
             Exit Sub
         End If
         Unanswered_Since = Date.MaxValue
+        If Condition IsNot Nothing Then
+            Pending.Dequeue()
+            Exit Sub
+        End If
         Dim Next_Answer As Object = Pending.Dequeue()
         If TypeOf Next_Answer Is [Delegate] Then
             ' Runs on a timer of its own after this tick, so that the dialogs it opens are answered;
