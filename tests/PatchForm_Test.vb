@@ -116,7 +116,9 @@ Public Class PatchForm_Test
         ' driver can hang when the log scrolls meanwhile, so it is made tall enough not to scroll.
         Patch_Manager.TextBox2.Clear()
         Patch_Manager.TextBox2.Height = 2000
-        Answer(DialogResult.OK)
+        ' The message is answered once 一键部署 has checked the config, its last step, so that the
+        ' download thread's lines after it are not mixed with its own.
+        Answer(Function(Dialog As Form) Patch_Manager.TextBox2.Text.Contains("配置文件信息获取成功"), DialogResult.OK)
         Patch_Manager.Button6.PerformClick()
         Wait_For(Function() Patch_Manager.TextBox2.Text.Contains("下载结束"))
         Assert.Contains("下载文件[missing.npk]" & vbNewLine & "失败", Patch_Manager.TextBox2.Text)
