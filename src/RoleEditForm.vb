@@ -498,18 +498,18 @@ Public Class RoleEditForm
     End Sub
     ''' <summary>
     ''' Keys.A through Keys.Z equal the ASCII codes of "A" to "Z", so this is an identity mapping:
-    ''' 'W' is 87, which is Keys.W. The Asc("A") terms cancel. It only holds for uppercase letters
-    ''' and digits, which is why the settings input is upper-cased first.
+    ''' 'W' is 87, which is Keys.W. It only holds for uppercase letters and digits, which is why the
+    ''' settings input is upper-cased first.
     ''' </summary>
     Private Function Convert_Keys_To_Char(ByVal Keys_Integer As Integer) As Char
-        Return Chr(Asc("A") + Keys_Integer - Asc("A"))
+        Return Chr(Keys_Integer)
     End Function
     ''' <summary>
     ''' Inverse of Convert_Keys_To_Char. Callers add Keys.Control to the result, and subtracting
     ''' Keys.Control later recovers the letter.
     ''' </summary>
     Private Function Convert_Char_To_Keys(ByVal Keys_Char As Char) As Integer
-        Return Asc("A") + Asc(Keys_Char) - Asc("A")
+        Return Asc(Keys_Char)
     End Function
     Private Sub 快捷1ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 快捷1ToolStripMenuItem.Click, 快捷10ToolStripMenuItem.Click, 快捷2ToolStripMenuItem.Click, 快捷3ToolStripMenuItem.Click, 快捷4ToolStripMenuItem.Click, 快捷5ToolStripMenuItem.Click, 快捷6ToolStripMenuItem.Click, 快捷7ToolStripMenuItem.Click, 快捷8ToolStripMenuItem.Click, 快捷9ToolStripMenuItem.Click
         ' Item names such as "快捷3ToolStripMenuItem" reduce to "3", which gives the 1-based button
