@@ -160,7 +160,7 @@ Public Class RoleEditForm
             Dim Showmessage As String = "即将删除下列角色信息：" & vbCrLf
             Showmessage &= "----------" & vbCrLf
             For Each eachdata_role As Integer In My_Role_Index_List
-                Showmessage &= "ID[" & vData_Role(eachdata_role).ID.ToString & "]角色[" & vData_Role(eachdata_role).Role & "]等级[" & vData_Role(eachdata_role).LV.ToString & "]名字[" & vData_Role(eachdata_role).Name & "]" & vbCrLf
+                Showmessage &= "ID[" & vData_Role(eachdata_role).ID.ToString & "]角色[" & vData_Role(eachdata_role).Role & "]等级[" & vData_Role(eachdata_role).Lv.ToString & "]名字[" & vData_Role(eachdata_role).Name & "]" & vbCrLf
             Next
             Showmessage &= vbCrLf & "删除后数据无法恢复，确认删除请键入[立即删除]"
             Dim My_MsgBox_Result As String = InputBox(Showmessage, "删除警告")
@@ -169,7 +169,7 @@ Public Class RoleEditForm
                 ' RemoveAt shifts the indexes of later roles.
                 Dim My_ID_List As New ArrayList
                 For Each eachdata_role As Integer In My_Role_Index_List
-                    My_ID_List.Add(CInt(vData_Role(eachdata_role).ID))
+                    My_ID_List.Add(vData_Role(eachdata_role).ID)
                 Next
                 For Each EachID As Integer In My_ID_List
                     PrintL("删除角色ID[" & EachID.ToString & "]")
@@ -398,7 +398,7 @@ Public Class RoleEditForm
         Dim Tips As String = "当前快捷键设置:" & vbCrLf
         Tips &= "----------" & vbCrLf
         For I As Integer = 0 To Button_Array.Count - 1
-            Tips &= (I + 1).ToString & "," & Button_Array(I).Text.ToString
+            Tips &= (I + 1).ToString & "," & Button_Array(I).Text
             If Button_Array(I).ShortcutKeys <> 0 Then
                 Tips &= "," & Convert_Keys_To_Char(Button_Array(I).ShortcutKeys - Keys.Control)
             End If
@@ -514,7 +514,7 @@ Public Class RoleEditForm
     Private Sub 快捷1ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 快捷1ToolStripMenuItem.Click, 快捷10ToolStripMenuItem.Click, 快捷2ToolStripMenuItem.Click, 快捷3ToolStripMenuItem.Click, 快捷4ToolStripMenuItem.Click, 快捷5ToolStripMenuItem.Click, 快捷6ToolStripMenuItem.Click, 快捷7ToolStripMenuItem.Click, 快捷8ToolStripMenuItem.Click, 快捷9ToolStripMenuItem.Click
         ' Item names such as "快捷3ToolStripMenuItem" reduce to "3", which gives the 1-based button
         ' index.
-        Button_Action(sender.Name.ToString.Replace("ToolStripMenuItem", "").Replace("快捷", ""))
+        Button_Action(sender.Name.Replace("ToolStripMenuItem", "").Replace("快捷", ""))
     End Sub
 
     Private Sub 修改列标题ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 修改列标题ToolStripMenuItem.Click
