@@ -10,15 +10,14 @@ Public Class AlarmForm
     End Sub
 
     Private Sub 删除任务ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 删除任务ToolStripMenuItem.Click
-        Dim this As DataGridView = DataGridView1
         Dim list As ArrayList = New ArrayList
         PrintL("删除任务")
         Dim tmp As String = "是否删除下列任务：" & vbCrLf & "----------" & vbCrLf
         ' Copies the selected entries out before removing any. Each row's Tag is its task, since
         ' grid row indexes no longer match positions in vData_Alarm once the grid is sorted.
-        For w = this.SelectedRows.Count - 1 To 0 Step -1
-            tmp += this.SelectedRows.Item(w).Tag.Name + vbCrLf
-            list.Add(this.SelectedRows.Item(w).Tag)
+        For w = DataGridView1.SelectedRows.Count - 1 To 0 Step -1
+            tmp += DataGridView1.SelectedRows.Item(w).Tag.Name + vbCrLf
+            list.Add(DataGridView1.SelectedRows.Item(w).Tag)
         Next
         tmp += vbCrLf + "数据删除后无法恢复，确认删除请键入[立即删除]" & vbCrLf
         ' InputBox returns an empty string on cancel, so only the exact phrase deletes; anything
@@ -31,7 +30,6 @@ Public Class AlarmForm
         Else
             PrintL("取消")
         End If
-        this = Nothing
 
         Show_Data()
 
