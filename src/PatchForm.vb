@@ -4,7 +4,7 @@ Public Class PatchForm
     Dim RunOnce As Boolean
 
     Dim tThread As Thread
-    Dim YunPatchData() As vString2
+    Dim YunPatchData() As Yunpatch_type
     Dim YunResData() As GamePatch.Yunres_type
     Dim localfile As String = Environment.GetEnvironmentVariable("LOCALAPPDATA") & "\..\LocalLow\DNF\DNF.cfg"
     Private Const PatchSPT As String = "{PatchSplitFlag}"
@@ -18,9 +18,9 @@ Public Class PatchForm
 
     Private Declare Function GetTickCount Lib "kernel32" () As Integer
 
-    Structure vString2
-        Dim str1 As String
-        Dim str2 As String
+    Structure Yunpatch_type
+        Dim Name As String
+        Dim File As String
     End Structure
 
     Private Sub printf(ByVal vString As String)
@@ -75,7 +75,7 @@ Public Class PatchForm
             Dim folders() As String = Split(IO.File.ReadAllText(vtemp, System.Text.Encoding.Unicode), vbNewLine, -1, CompareMethod.Binary)
             For folders_i = 0 To folders.Length - 1
                 Dim cmd_temp() As String
-                Dim dirlist() As System.IO.DriveInfo
+                Dim drives() As System.IO.DriveInfo
                 printf("检索 " & folders(folders_i) & vbNewLine)
 
                 If folders(folders_i).Length <> 0 Then
@@ -83,23 +83,23 @@ Public Class PatchForm
                     Select Case cmd_temp(0).ToLower
                         Case "reg"
                             If cmd_temp.Length = 4 Then
-                                Dim uppath As Microsoft.Win32.RegistryKey
-                                Dim downpath As Microsoft.Win32.RegistryKey
+                                Dim rootkey As Microsoft.Win32.RegistryKey
+                                Dim subkey As Microsoft.Win32.RegistryKey
 
                                 Select Case cmd_temp(1).ToLower
                                     Case "hklm"
-                                        uppath = My.Computer.Registry.LocalMachine
+                                        rootkey = My.Computer.Registry.LocalMachine
                                     Case "hkcu"
-                                        uppath = My.Computer.Registry.CurrentUser
+                                        rootkey = My.Computer.Registry.CurrentUser
                                     Case Else
                                         Continue For
                                 End Select
 
-                                downpath = uppath.OpenSubKey(cmd_temp(2), False)
+                                subkey = rootkey.OpenSubKey(cmd_temp(2), False)
 
-                                If downpath IsNot Nothing Then
-                                    alldir_temp = downpath.GetValue(cmd_temp(3), "").ToString
-                                    downpath.Close()
+                                If subkey IsNot Nothing Then
+                                    alldir_temp = subkey.GetValue(cmd_temp(3), "").ToString
+                                    subkey.Close()
                                     If CheckGamePath(alldir_temp) = True Then
                                         TextBox1.Text = alldir_temp
                                         printf("找到DNF安装路径" & vbNewLine)
@@ -116,9 +116,9 @@ Public Class PatchForm
                             End If
                         Case "path"
                             If cmd_temp.Length = 2 Then
-                                dirlist = System.IO.DriveInfo.GetDrives
-                                For drv = 0 To dirlist.Length - 1
-                                    Select Case dirlist(drv).DriveType
+                                drives = System.IO.DriveInfo.GetDrives
+                                For drv = 0 To drives.Length - 1
+                                    Select Case drives(drv).DriveType
                                         Case IO.DriveType.Removable
                                             Continue For
                                         Case IO.DriveType.Fixed
@@ -131,9 +131,9 @@ Public Class PatchForm
 
                                     End Select
 
-                                    If dirlist(drv).DriveType <> IO.DriveType.Network Then
-                                        If dirlist(drv).IsReady = True Then
-                                            alldir_temp = Replace(Replace(cmd_temp(1), "$(driver)", dirlist(drv).Name), "\\", "\")
+                                    If drives(drv).DriveType <> IO.DriveType.Network Then
+                                        If drives(drv).IsReady = True Then
+                                            alldir_temp = Replace(Replace(cmd_temp(1), "$(driver)", drives(drv).Name), "\\", "\")
                                             If CheckGamePath(alldir_temp) = True Then
                                                 TextBox1.Text = alldir_temp
                                                 printf("找到DNF安装路径" & vbNewLine)
@@ -171,11 +171,11 @@ Public Class PatchForm
                 list_temp = Split(filelist(filelist_i), PatchSPT, -1, CompareMethod.Binary)
                 If list_temp.Length < 2 Then Continue For
 
-                YunPatchData(filelist_i).str1 = list_temp(0)
-                YunPatchData(filelist_i).str2 = list_temp(1)
+                YunPatchData(filelist_i).Name = list_temp(0)
+                YunPatchData(filelist_i).File = list_temp(1)
 
-                ListBox1.Items.Add(YunPatchData(filelist_i).str1)
-                printf("找到补丁" & YunPatchData(filelist_i).str1 & vbNewLine)
+                ListBox1.Items.Add(YunPatchData(filelist_i).Name)
+                printf("找到补丁" & YunPatchData(filelist_i).Name & vbNewLine)
             Next
 
             If filelist.Length = 1 Then
@@ -341,14 +341,14 @@ Public Class PatchForm
             End If
         End If
     End Sub
-    Private Sub PatchAll_Activated(sender As Object, e As EventArgs) Handles Me.Activated
+    Private Sub PatchForm_Activated(sender As Object, e As EventArgs) Handles Me.Activated
         If RunOnce = False Then
             init()
             RunOnce = True
         End If
 
     End Sub
-    Private Sub PatchAll_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub PatchForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         RunOnce = False
         tThread = New System.Threading.Thread(AddressOf DownloadFile)
         SetButton(True)
@@ -427,14 +427,14 @@ Public Class PatchForm
         If MsgBox("是否上传本地配置文件[DNF.CFG]？", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             Dim flastwritetime As DateTime
             Dim vmeta As String
-            Dim vstr1 As String
+            Dim vtemp As String
             printf("上传配置文件..." & vbNewLine)
             flastwritetime = IO.File.GetLastWriteTime(localfile)
             vmeta = flastwritetime.Year.ToString & "," & flastwritetime.Month.ToString & "," & flastwritetime.Day.ToString & "," & flastwritetime.Hour.ToString & "," & flastwritetime.Minute.ToString & "," & flastwritetime.Second.ToString
-            vstr1 = IO.Path.GetTempFileName
-            IO.File.WriteAllText(vstr1, vmeta)
-            Internet.Send_File_To_OSS(vstr1, Code.EDITING_YUN_USER & "-dnfcfg-update")
-            IO.File.Delete(vstr1)
+            vtemp = IO.Path.GetTempFileName
+            IO.File.WriteAllText(vtemp, vmeta)
+            Internet.Send_File_To_OSS(vtemp, Code.EDITING_YUN_USER & "-dnfcfg-update")
+            IO.File.Delete(vtemp)
             Internet.Send_File_To_OSS(localfile, Code.EDITING_YUN_USER & "-dnfcfg")
             printf("配置文件上传结束" & vbNewLine)
             find_cfg()
@@ -444,13 +444,13 @@ Public Class PatchForm
     End Sub
     Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click
         Try
-            Dim ostr As Date
-            ostr = Label2.Text
+            Dim onlinedatetime As Date
+            onlinedatetime = Label2.Text
             If MsgBox("是否下载云端配置文件[DNF.CFG]？", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
 
                 printf("下载配置文件..." & vbNewLine)
-                If Internet.Download_File(Code.EDITING_YUN_USER & "-dnfcfg", localfile) = True Then IO.File.SetLastWriteTime(localfile, ostr) Else printf("下载配置文件失败" & vbNewLine)
+                If Internet.Download_File(Code.EDITING_YUN_USER & "-dnfcfg", localfile) = True Then IO.File.SetLastWriteTime(localfile, onlinedatetime) Else printf("下载配置文件失败" & vbNewLine)
                 find_cfg()
                 printl()
             End If
@@ -554,10 +554,10 @@ Public Class PatchForm
         Try
             For l_i = 0 To ListBox1.SelectedItems.Count - 1
                 For j_i = 0 To YunPatchData.Length - 1
-                    If YunPatchData(j_i).str1 = ListBox1.SelectedItems.Item(l_i) Then
-                        printf("应用补丁" & YunPatchData(j_i).str1 & "...")
-                        Dim vdest As String = vpath & "\ImagePacks2\" & YunPatchData(j_i).str2
-                        If IsInsideFolder(vpath & "\ImagePacks2", vdest) AndAlso Internet.Download_File(Code.EDITING_YUN_USER & "-patch-items-" & YunPatchData(j_i).str2, vdest) = True Then
+                    If YunPatchData(j_i).Name = ListBox1.SelectedItems.Item(l_i) Then
+                        printf("应用补丁" & YunPatchData(j_i).Name & "...")
+                        Dim vdest As String = vpath & "\ImagePacks2\" & YunPatchData(j_i).File
+                        If IsInsideFolder(vpath & "\ImagePacks2", vdest) AndAlso Internet.Download_File(Code.EDITING_YUN_USER & "-patch-items-" & YunPatchData(j_i).File, vdest) = True Then
                             printf("成功" & vbNewLine)
                         Else
                             printf("失败" & vbNewLine)
@@ -574,10 +574,10 @@ Public Class PatchForm
         Try
             For l_i = 0 To ListBox1.SelectedItems.Count - 1
                 For j_i = 0 To YunPatchData.Length - 1
-                    If YunPatchData(j_i).str1 = ListBox1.SelectedItems.Item(l_i) Then
-                        printf("删除补丁" & YunPatchData(j_i).str1 & "...")
+                    If YunPatchData(j_i).Name = ListBox1.SelectedItems.Item(l_i) Then
+                        printf("删除补丁" & YunPatchData(j_i).Name & "...")
                         Try
-                            Dim vdest As String = vpath & "\ImagePacks2\" & YunPatchData(j_i).str2
+                            Dim vdest As String = vpath & "\ImagePacks2\" & YunPatchData(j_i).File
                             If IsInsideFolder(vpath & "\ImagePacks2", vdest) Then
                                 IO.File.Delete(vdest)
                                 printf("成功" & vbNewLine)
@@ -745,13 +745,13 @@ Public Class PatchForm
 
     Private Sub DownloadFile()
         Dim resinfo() As String
-        Dim localfile As String = IO.Path.GetTempFileName
+        Dim vtemp As String = IO.Path.GetTempFileName
 
         For Each i As GamePatch.Yunres_type In thread_ArrayList
             Me.Invoke(New invoker_string(AddressOf printf), "下载清单文件" & vbNewLine)
 
             Try
-                My.Computer.Network.DownloadFile("http://oss-dnf.example/" & i.Key & "/detail", localfile, Nothing, Nothing, False, 60000, True)
+                My.Computer.Network.DownloadFile("http://oss-dnf.example/" & i.Key & "/detail", vtemp, Nothing, Nothing, False, 60000, True)
             Catch ex As Exception
                 MsgBox("配置错误，请联系管理员")
                 Continue For
@@ -760,7 +760,7 @@ Public Class PatchForm
             Me.Invoke(New invoker_string(AddressOf printf), "解析清单" & vbNewLine)
 
             Dim z_i As Integer = 0
-            For Each line As String In IO.File.ReadAllLines(localfile)
+            For Each line As String In IO.File.ReadAllLines(vtemp)
                 resinfo = Split(line, "|", -1, CompareMethod.Binary)
 
                 If resinfo.Length = 3 Then
@@ -779,7 +779,7 @@ Public Class PatchForm
                 End If
             Next
         Next
-        IO.File.Delete(localfile)
+        IO.File.Delete(vtemp)
 
         Me.Invoke(New invoker_string(AddressOf printf), "下载结束" & vbNewLine)
 
