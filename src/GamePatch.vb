@@ -255,7 +255,7 @@ Select_new:
         Dim vres_file_list As String = Path.GetTempFileName
         Me.Invoke(New invoker_string(AddressOf PF), "下载清单文件")
         Try
-            My.Computer.Network.DownloadFile("http://oss-dnf.example/" & thread_key &
+            My.Computer.Network.DownloadFile(OSS_URL & thread_key &
                                              "/detail", vres_file_list, Nothing, Nothing, False, 60000, True)
         Catch ex As Exception
             MsgBox("配置错误，请联系管理员")

@@ -751,7 +751,7 @@ Public Class PatchForm
             Me.Invoke(New invoker_string(AddressOf printf), "下载清单文件" & vbNewLine)
 
             Try
-                My.Computer.Network.DownloadFile("http://oss-dnf.example/" & i.Key & "/detail", vtemp, Nothing, Nothing, False, 60000, True)
+                My.Computer.Network.DownloadFile(Internet.OSS_URL & i.Key & "/detail", vtemp, Nothing, Nothing, False, 60000, True)
             Catch ex As Exception
                 MsgBox("配置错误，请联系管理员")
                 Continue For
