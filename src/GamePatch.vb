@@ -96,20 +96,20 @@ Public Class GamePatch
     End Function
 
 
-    Private Sub YunResources_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Me.刷新ToolStripMenuItem_Click(Me, e)
+    Private Sub GamePatch_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Me.Button2_Click(Me, e)
 
         If CheckPath() = False Then
-            Dim pp As String = FindDNF()
-            If pp = "" Then
+            Dim FoundPath As String = FindDNF()
+            If FoundPath = "" Then
                 Me.TextBox1.Text = "自动查找失败，请手工指定DNF文件夹"
             Else
-                Me.TextBox1.Text = pp
+                Me.TextBox1.Text = FoundPath
             End If
         End If
     End Sub
 
-    Private Sub 刷新ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim resourcespath_list_file As String = Path.GetTempFileName
         PF("Get resourcespath-list")
         If Download_File("resourcespath-list", resourcespath_list_file) Then
