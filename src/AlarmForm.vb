@@ -57,9 +57,9 @@ Public Class AlarmForm
     End Sub
 
     Private Sub 添加任务ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 添加任务ToolStripMenuItem.Click
-        Dim tmp As My_Alarm_Type
-        tmp.Name = InputBox("输入任务名称")
-        tmp.Info = InputBox("输入任务备注")
+        Dim new_task As My_Alarm_Type
+        new_task.Name = InputBox("输入任务名称")
+        new_task.Info = InputBox("输入任务备注")
 
         Dim tmp_InputDate_str As String = ""
         Dim tmp_InputDate_date_Str() As String
@@ -90,10 +90,10 @@ Public Class AlarmForm
                             ' reports it as an input error.
                             Dim tmp_date As Date = New Date(CInt(tmp_InputDate_date_Str(0)), CInt(tmp_InputDate_date_Str(1)), CInt(tmp_InputDate_date_Str(2)))
                             If input_i = 1 Then
-                                tmp.Start_date = tmp_date
+                                new_task.Start_date = tmp_date
                                 input_i = 2
                             Else
-                                tmp.End_date = tmp_date
+                                new_task.End_date = tmp_date
                                 Exit Do
                             End If
                         Else
@@ -116,10 +116,10 @@ Public Class AlarmForm
                     If IsNumeric(tmp_InputDate_date_Str(0)) And IsNumeric(tmp_InputDate_date_Str(1)) And IsNumeric(tmp_InputDate_date_Str(2)) Then
                         Dim tmp_date As Date = New Date(CInt(tmp_InputDate_date_Str(0)), CInt(tmp_InputDate_date_Str(1)), CInt(tmp_InputDate_date_Str(2)))
                         If input_i = 1 Then
-                            tmp.Start_date = tmp_date
+                            new_task.Start_date = tmp_date
                             input_i = 2
                         Else
-                            tmp.End_date = tmp_date
+                            new_task.End_date = tmp_date
                             Exit Do
                         End If
                     Else
@@ -134,7 +134,7 @@ Public Class AlarmForm
 
 
         Loop
-        vData_Alarm.Add(tmp)
+        vData_Alarm.Add(new_task)
         Show_Data()
 
     End Sub

@@ -119,11 +119,11 @@ Public Class RoleEditForm
             Exit Sub
         End If
         PrintL("新建角色ID[" & My_New_Role_ID.ToString & "]")
-        Dim My_Role_X As My_Role_Type = Nothing
+        Dim My_New_Role As My_Role_Type = Nothing
         ' One empty value per extra title, as 新增数据列 keeps ExData aligned.
-        My_Role_X.ExData = ArrayList.Repeat("", vData_Title.Length - 4)
-        My_Role_X.ID = My_New_Role_ID
-        vData_Role.Add(My_Role_X)
+        My_New_Role.ExData = ArrayList.Repeat("", vData_Title.Length - 4)
+        My_New_Role.ID = My_New_Role_ID
+        vData_Role.Add(My_New_Role)
         PrintL("成功")
         Show_Data()
         Show_Role_List()
@@ -325,9 +325,9 @@ Public Class RoleEditForm
             If change_list.Count <> 2 Then
                 MsgBox("选定列过多或不足，请选定2列数据进行以进行交换")
             Else
-                For Each Temp_type As Integer In change_list
+                For Each Temp_Column As Integer In change_list
                     ' Columns 0 to 2 are Role, Lv and Name and are never swapped.
-                    If Temp_type < 3 Then
+                    If Temp_Column < 3 Then
                         Dim Temp_String As String = "下列数据禁止交换：" & vbCrLf & "----------" & vbCrLf
                         For I As Integer = 1 To 3
                             Temp_String &= vData_Title(I) & vbCrLf
